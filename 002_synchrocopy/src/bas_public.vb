@@ -355,8 +355,8 @@ Module bas_public
     ''' <returns>the path to applicatinos datas</returns>
     Public Function App_Path() As String
         Dim strNormalPath As String = System.IO.Path.GetFullPath(System.Reflection.Assembly.GetExecutingAssembly().Location)
-        Dim index As Integer = strNormalPath.LastIndexOf("\")
-        ' Keeps the trailing backslash, so file names can be appended directly.
+        Dim index As Integer = strNormalPath.LastIndexOf(System.IO.Path.DirectorySeparatorChar)
+        ' Keeps the trailing separator, so file names can be appended directly.
         strNormalPath = strNormalPath.Substring(0, index + 1)
         Return strNormalPath
     End Function
@@ -406,7 +406,7 @@ Module bas_public
         Dim di As System.IO.DirectoryInfo
         Dim fi As FileInfo
         ' first check the base exists
-        Dim strFile As String = strBase & strPath
+        Dim strFile As String = Replace(strBase & strPath, "/", "\")
         ' Nothing to do when the file is already there.
         fi = New FileInfo(strFile)
         If fi.Exists Then

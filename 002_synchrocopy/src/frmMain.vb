@@ -927,9 +927,9 @@ Public Class frmMain
                         ' The recycle bin or a permanent delete follows the saved option.
                         ' OnlyErrorDialogs lets the shell show failures.
                         If bln_del_to_bin = True Then
-                            My_Comp.FileSystem.DeleteFile(f.FullName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
+                            FileIO.FileSystem.DeleteFile(f.FullName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin)
                         Else
-                            My_Comp.FileSystem.DeleteFile(f.FullName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
+                            FileIO.FileSystem.DeleteFile(f.FullName, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.DeletePermanently)
                         End If
                         myTraceb.WriteLine(";" & "OK")
                     End If
