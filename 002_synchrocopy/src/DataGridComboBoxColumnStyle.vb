@@ -10,13 +10,15 @@ Public Class DataGridComboBoxColumnStyle
 
     Private xMargin As Integer = 2
     Private yMargin As Integer = 1
-    Private Combo As New DataGridComboBox()
+    Private WithEvents Combo As New DataGridComboBox()
     Private _DisplayMember As String
     Private _ValueMember As String
     Private OldVal As String = String.Empty
     Private InEdit As Boolean = False
     Private sLang As String
     Private sError As String
+    Private EditSource As CurrencyManager
+    Private EditRow As Integer
 
 
     ''' <summary>
@@ -265,8 +267,18 @@ Public Class DataGridComboBoxColumnStyle
             Me.DataGridTableStyle.DataGrid.Invalidate(r)
         End If
 
+        EditSource = Source
+        EditRow = Rownum
         ' Set last, because Commit accepts without writing while InEdit is False.
         InEdit = True
+    End Sub
+
+    ''' <summary>
+    ''' Commits a pick from the list at once: a read-only grid on Mono aborts the edit instead of
+    ''' committing it when the cell is left. Leaving the cell afterwards finds InEdit False.
+    ''' </summary>
+    Private Sub Combo_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles Combo.SelectionChangeCommitted
+        Commit(EditSource, EditRow)
     End Sub
     Protected Overloads Overrides Function GetMinimumHeight() As Integer
 
@@ -318,7 +330,7 @@ Public Class DataGridComboBoxColumnStyle
         Dim s As String = GetText(GetColumnValueAtRow(Source, RowNum))
         PaintText(g, Bounds, s, AlignToRight)
     End Sub
-    Protected Overloads Sub Paint( _
+    Protected Overloads Overrides Sub Paint( _
          ByVal g As Graphics, _
          ByVal Bounds As Rectangle, _
          ByVal Source As CurrencyManager, _
@@ -341,6 +353,9 @@ Public Class DataGridComboBoxColumnStyle
         End If
         If Not (Value Is Nothing) Then
             Value.Controls.Add(Combo)
+            ' Handing the grid's context on fills the list from DataSource also where adding the
+            ' combo to a grid already shown does not raise BindingContextChanged (Mono).
+            Combo.BindingContext = Value.BindingContext
         End If
     End Sub
     Protected Overrides Sub UpdateUI(ByVal Source As CurrencyManager, _

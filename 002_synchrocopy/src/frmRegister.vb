@@ -33,7 +33,7 @@ Public Class frmRegister
     Private Sub btn_Register_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Register.Click
         Dim sReg As String
         Dim s As New StringBuilder
-        s.Append(txtReg.Text)
+        s.Append(Replace(Replace(txtReg.Text, vbCrLf, vbLf), vbLf, vbCrLf))
         ' The paste must be longer than the 15 characters removed below, or Remove would fail.
         If s.Length <= 15 Then
             MessageBox.Show(ERM.getErrorString("010"), ERM.getErrorString("002"))

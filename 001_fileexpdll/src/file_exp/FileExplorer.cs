@@ -100,7 +100,7 @@ namespace file_exp
 						driveNode.ImageIndex         = 0;
 						driveNode.SelectedImageIndex = 0;
 					}
-					driveNode.Text = di.Name; //"C:\"
+					driveNode.Text = di.Name.Replace('/', '\\'); //"C:\", and "\" for the root "/"
 					driveNode.Nodes.Add("");  //Dummy
 					treeView.Nodes.Add( driveNode);
 					bResult = true;
@@ -139,7 +139,7 @@ namespace file_exp
 					}
 					currentDir = new DirectoryInfo( d);
 				} else {
-					currentDir = new DirectoryInfo( parentNode.FullPath + "\\");
+					currentDir = new DirectoryInfo( parentNode.FullPath.TrimEnd('\\') + "\\");
 				}
 
                 // Call this only once per node, while the placeholder is still its first child. A

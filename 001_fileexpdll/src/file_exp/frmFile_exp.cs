@@ -564,16 +564,17 @@ namespace file_exp {
         /// Walks the tree one path segment at a time, case-insensitively, from the first root node
         /// down. For example "c:\temp\a.txt" splits into "c:", "temp", "a.txt". A trailing
         /// backslash on a node label is dropped before the match, so a drive label "C:\" matches
-        /// the segment "c:".
+        /// the segment "c:". A "/" counts as "\", so "/tmp/a.txt" starts with an empty segment,
+        /// which the root label "\" matches.
         /// </summary>
         public void SearchFile(string sFilename, TreeView myTreeview, bool bExpand, bool bMsg) {
 
             int i = 0;
             TreeNode TN = null;
             sFilename += "";
-            // Doubled backslashes are folded to one so that FullPath built with a separator of "\"
-            // still matches.
-            string sFile = sFilename.ToLower().Replace(@"\\", @"\");
+            // Slashes become backslashes and doubled backslashes are folded to one so that
+            // FullPath built with a separator of "\" still matches.
+            string sFile = sFilename.ToLower().Replace('/', '\\').Replace(@"\\", @"\");
             string sTreenode = string.Empty;   
                
 
@@ -789,8 +790,7 @@ namespace file_exp {
                         // A move is done as copy then recycle-delete of the source, so the
                         // original goes to the Recycle Bin instead of being removed for good.
                         if (radioButtonM.Checked) {
-                            Computer c = new Computer();
-                            c.FileSystem.DeleteFile(fi.FullName, UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin);
+                            FileSystem.DeleteFile(fi.FullName, UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin);
                             TN.Remove(); // move, delete old file & node
                         }
                         trwFileExplorerT.SelectedNode = curNodeT;
@@ -940,9 +940,8 @@ namespace file_exp {
                 if ((MessageBox.Show(GetResource("sConfirmDelete") + "\r\n" + curNode.FullPath, GetResource("sDeleted"),
                           MessageBoxButtons.YesNo) != DialogResult.Yes)) return;
 
-                Computer computer = new Computer();
                 Cursor.Current = Cursors.WaitCursor;
-                computer.FileSystem.DeleteFile(fi.FullName, UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin);
+                FileSystem.DeleteFile(fi.FullName, UIOption.OnlyErrorDialogs, RecycleOption.SendToRecycleBin);
                 Cursor.Current = Cursors.Default;
                 curNode.Remove();
             } catch (Exception ex) {

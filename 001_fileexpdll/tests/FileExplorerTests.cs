@@ -1,0 +1,213 @@
+using System;
+using System.Collections.Generic;
+using System.IO;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using file_exp;
+using Xunit;
+
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
+public class FileExplorerTests : IDisposable
+{
+    readonly string dir = Path.Combine(Path.GetTempPath(), "fe_" + Guid.NewGuid().ToString("N"));
+    readonly List<string> shown = new List<string>();   // captions of the message boxes answered
+
+    public FileExplorerTests()
+    {
+        Directory.CreateDirectory(Path.Combine(dir, "left"));
+        Directory.CreateDirectory(Path.Combine(dir, "right"));
+        File.WriteAllText(P("left/a.txt"), "new");
+        File.WriteAllText(P("right/b.txt"), "b");
+        FileExplorer.sLang = "EN";
+    }
+
+    public void Dispose() { Directory.Delete(dir, true); }
+
+    string P(string name) { return Path.Combine(dir, name); }
+
+    // Opens the explorer as a caller does, runs body once the form shows, then closes it.
+    // Message boxes met meanwhile are answered in turn from answers (No when none is left).
+    void Explore(Action<Form> body, params DialogResult[] answers)
+    {
+        FileExplorer.sFilenameS = P("left/a.txt");
+        FileExplorer.sFilenameT = dir + "/right\\b.txt";   // mixed separators, as the program builds them
+        var queue = new Queue<DialogResult>(answers);
+        Exception failure = null;
+        Form shownForm = null;
+        // Two timers: a timer does not tick again while its own Tick handler runs.
+        var answer = new Timer { Interval = 100 };
+        answer.Tick += (s, e) => {
+            foreach (Form f in Application.OpenForms.Cast<Form>().Where(f => f.Visible && f.GetType().Name.Contains("MessageBox")).ToArray()) {
+                shown.Add(f.Text);
+                f.DialogResult = queue.Count > 0 ? queue.Dequeue() : DialogResult.No;
+            }
+        };
+        var run = new Timer { Interval = 100 };
+        run.Tick += (s, e) => {
+            Form f = Application.OpenForms.OfType<frmFile_exp>().FirstOrDefault(x => x.Visible);
+            if (f == null) return;
+            run.Stop();
+            shownForm = f;
+            try { body(f); } catch (Exception ex) { failure = ex; }
+            f.Close();
+        };
+        answer.Start();
+        run.Start();
+        FileExplorer.OpenForm(true, true, false);
+        answer.Dispose();
+        run.Dispose();
+        if (shownForm != null) shownForm.Dispose();   // OpenForm leaves it to the finalizer, which fails on Mono
+        if (failure != null) throw new Exception(failure.Message, failure);
+    }
+
+    static T Get<T>(Form f, string name) where T : Control { return (T)f.Controls.Find(name, true)[0]; }
+
+    static void Call(Form f, string handler, params object[] args)
+    {
+        typeof(frmFile_exp).GetMethod(handler, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(f, args);
+    }
+
+    static TreeNode Child(TreeNode parent, string text) { return parent.Nodes.Cast<TreeNode>().FirstOrDefault(n => n.Text == text); }
+
+    static IEnumerable<string> Texts(Control c)
+    {
+        yield return c.Text;
+        if (c.ContextMenuStrip != null) foreach (ToolStripItem i in c.ContextMenuStrip.Items) yield return i.Text;
+        if (c is ListView) foreach (ColumnHeader h in ((ListView)c).Columns) yield return h.Text;
+        foreach (Control k in c.Controls) foreach (string t in Texts(k)) yield return t;
+    }
+
+    [Fact]
+    public void OpenForm_SelectsBothFiles_InEachLanguage()
+    {
+        foreach (string[] lang in new[] { new[] { "EN", "Copy" }, new[] { "FR", "Copier" }, new[] { "ES", "Copiar" } }) {
+            FileExplorer.sLang = lang[0];
+            Explore(f => {
+                Assert.Equal(P("left/a.txt"), new FileInfo(Get<TreeView>(f, "trwFileExplorerS").SelectedNode.FullPath).FullName);
+                Assert.Equal(P("right/b.txt"), new FileInfo(Get<TreeView>(f, "trwFileExplorerT").SelectedNode.FullPath).FullName);
+                Assert.Equal(lang[1], Get<RadioButton>(f, "radioButtonC").Text);
+                Assert.DoesNotContain("Undef", Texts(f));
+            });
+        }
+    }
+
+    [Fact]
+    public void Browse_FiltersHiddenFiles_ShowsDetails_Refreshes()
+    {
+        Directory.CreateDirectory(P("left/.hid"));
+        File.WriteAllText(P("left/.h.txt"), "h");
+        foreach (bool hidden in new[] { false, true }) {
+            FileExplorer.bHidden = hidden;
+            TreeNode node = new TreeView().Nodes.Add(P("left"));
+            node.Nodes.Add("");
+            new FileExplorer().EnumerateDirectory(node);
+            Assert.Equal(hidden ? ".h.txt .hid a.txt" : "a.txt", string.Join(" ", node.Nodes.Cast<TreeNode>().Select(n => n.Text).OrderBy(t => t, StringComparer.Ordinal)));
+            Assert.Equal(2, Child(node, "a.txt").ImageIndex);
+        }
+        FileExplorer.bHidden = false;
+
+        Explore(f => {
+            ListViewItem row = Get<ListView>(f, "file_listViewS").Items[0];
+            FileInfo fi = new FileInfo(P("left/a.txt"));
+            Assert.Equal(new[] { "a.txt", fi.Length.ToString("N0"), fi.LastWriteTime.ToString() },
+                         row.SubItems.Cast<ListViewItem.ListViewSubItem>().Take(3).Select(i => i.Text));
+            TreeView tree = Get<TreeView>(f, "trwFileExplorerS");
+            Get<Button>(f, "btnRefreshS").PerformClick();
+            Assert.Equal("Desktop", tree.SelectedNode.Tag);
+            Assert.Equal(1, tree.Nodes[1].Nodes.Count);   // folders collapsed to their placeholder again
+        });
+    }
+
+    [Fact]
+    public void DropLeftToRight_CopiesAndMoves()
+    {
+        File.WriteAllText(P("left/c.txt"), "c");
+        File.WriteAllText(P("right/a.txt"), "old");
+        Explore(f => {
+            TreeView left = Get<TreeView>(f, "trwFileExplorerS"), right = Get<TreeView>(f, "trwFileExplorerT");
+            TreeNode a = left.SelectedNode, dest = right.SelectedNode.Parent;
+            Action<TreeNode> drop = n => {
+                var pt = right.PointToScreen(new System.Drawing.Point(dest.Bounds.X + 2, dest.Bounds.Y + 2));
+                Call(f, "trwFileExplorerT_DragDrop", right, new DragEventArgs(new DataObject(n), 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.Move));
+            };
+
+            Get<RadioButton>(f, "radioButtonC").Checked = true;          // copy, auto overwrite
+            drop(a);
+            Assert.Equal("new", File.ReadAllText(P("right/a.txt")));
+            Assert.True(File.Exists(P("left/a.txt")));
+
+            Get<RadioButton>(f, "radioButtonM").Checked = true;          // move to a new name
+            drop(Child(a.Parent, "c.txt"));
+            Assert.True(File.Exists(P("right/c.txt")));
+            Assert.False(File.Exists(P("left/c.txt")));
+
+            File.WriteAllText(P("right/a.txt"), "old");                   // move, overwrite prompt
+            Get<CheckBox>(f, "chkOverwrite").Checked = false;
+            drop(a);
+            Assert.Equal("new", File.ReadAllText(P("right/a.txt")));
+            Assert.False(File.Exists(P("left/a.txt")));
+            Assert.Null(a.TreeView);
+        }, DialogResult.Yes, DialogResult.Yes, DialogResult.Yes, DialogResult.Yes);
+        Assert.Equal(4, shown.Count);
+    }
+
+    [Fact]
+    public void Delete_FileAfterConfirmation_AndEmptyFolder()
+    {
+        Directory.CreateDirectory(P("left/empty"));
+        Explore(f => {
+            TreeView tree = Get<TreeView>(f, "trwFileExplorerS");
+            TreeNode a = tree.SelectedNode, folder = a.Parent;
+            ToolStripItem delete = tree.ContextMenuStrip.Items[0];
+            delete.PerformClick();                                        // answered No
+            Assert.True(File.Exists(P("left/a.txt")));
+            delete.PerformClick();
+            Assert.False(File.Exists(P("left/a.txt")));
+            Assert.Null(Child(folder, "a.txt"));
+            tree.SelectedNode = Child(folder, "empty");
+            delete.PerformClick();
+            Assert.False(Directory.Exists(P("left/empty")));
+        }, DialogResult.No, DialogResult.Yes, DialogResult.Yes);
+    }
+
+    [Fact]
+    public void Rename_RefusesBadCharactersAndBlank()
+    {
+        Explore(f => {
+            TreeView tree = Get<TreeView>(f, "trwFileExplorerS");
+            TreeNode a = tree.SelectedNode;
+            Action<string> rename = label => {                            // menu Rename, type, Enter
+                tree.ContextMenuStrip.Items[1].PerformClick();
+                tree.Controls.OfType<TextBox>().First().Text = label;
+                a.EndEdit(false);
+            };
+            foreach (string bad in new[] { "x:y.txt", "x|y.txt", "" }) {
+                rename(bad);
+                Assert.Equal("a.txt", a.Text);
+                Assert.True(File.Exists(P("left/a.txt")));
+            }
+            rename("d.txt");
+            Assert.Equal("d.txt", a.Text);
+            Assert.True(File.Exists(P("left/d.txt")));
+        });
+        Assert.Equal(new[] { "Node Label Edit", "Node Label Edit", "Node Label Edit" }, shown);
+    }
+
+    [Fact]
+    public void NewFolder_IsNumberedInTheFilesFolder()
+    {
+        Explore(f => {
+            TreeView tree = Get<TreeView>(f, "trwFileExplorerS");
+            TreeNode a = tree.SelectedNode;
+            for (int i = 0; i < 2; i++) {
+                tree.SelectedNode = a;
+                tree.ContextMenuStrip.Items[3].PerformClick();
+            }
+            Assert.True(Directory.Exists(P("left/New folder")));
+            Assert.True(Directory.Exists(P("left/New folder1")));
+            Assert.Equal("New folder1", tree.SelectedNode.Text);
+        });
+    }
+}
