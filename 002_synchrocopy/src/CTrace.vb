@@ -182,7 +182,7 @@ Public Class CTrace : Implements IDisposable
         System.Diagnostics.Trace.WriteLine(";" & "Exception:" & ex.Message)
         If bln_debug Then
             ' Prefixes every stack frame line with ";" to keep it in the same column.
-            System.Diagnostics.Trace.WriteLine(";" & Replace(ex.StackTrace, vbCrLf, vbCrLf & ";"))
+            System.Diagnostics.Trace.WriteLine(";" & Replace(ex.StackTrace, vbLf, vbLf & ";"))
         End If
 
     End Sub

@@ -314,11 +314,6 @@ Module bas_public
             End If
             ' get end of substr
             intEndSub = sEntry.IndexOf(sdelim, intStartSub + 1)
-            ' test for adjacent delims ie. sub1,,sub3
-            ' without this test, wouldn't add empty string
-            If intEndSub = intStartSub Then
-                arrRet.Add(String.Empty)
-            End If
             ' test for last substring
             If intEndSub < 0 Then
                 arrRet.Add(sEntry.Substring(intStartSub + bytDelimOffset))
