@@ -265,7 +265,7 @@ Public Class JobTests
         Reset()
         Dim f As frmMain = NewMain()
         Try
-            Dim code As String = "-------" & String.Join(vbCrLf, "Jane Doe", "jane@example.org", "2024-01-01", "0", "123456") & "--------"
+            Dim code As String = "-------" & String.Join(vbLf, "Jane Doe", "jane@example.org", "2024-01-01", "0", "123456") & "--------"
             Dim texts As List(Of String) = Answer(
                 Sub() f.mnuRegister.PerformClick(),
                 New Action(Of Form)(
