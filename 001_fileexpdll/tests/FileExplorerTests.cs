@@ -173,24 +173,31 @@ public class FileExplorerTests : IDisposable
     }
 
     [Fact]
-    public void Rename_RefusesBadCharactersAndBlank()
+    public void Rename_FilesAndFoldersInBothPanes_RefusesBadCharactersAndBlank()
     {
+        Directory.CreateDirectory(P("left/sub"));
+        Directory.CreateDirectory(P("right/sub"));
         Explore(f => {
-            TreeView tree = Get<TreeView>(f, "trwFileExplorerS");
-            TreeNode a = tree.SelectedNode;
-            Action<string> rename = label => {                            // menu Rename, type, Enter
+            TreeView left = Get<TreeView>(f, "trwFileExplorerS"), right = Get<TreeView>(f, "trwFileExplorerT");
+            TreeNode a = left.SelectedNode, leftSub = Child(a.Parent, "sub"), rightSub = Child(right.SelectedNode.Parent, "sub");
+            Action<TreeView, TreeNode, string> rename = (tree, node, label) => {   // menu Rename, type, Enter
+                tree.SelectedNode = node;
                 tree.ContextMenuStrip.Items[1].PerformClick();
                 tree.Controls.OfType<TextBox>().First().Text = label;
-                a.EndEdit(false);
+                node.EndEdit(false);
             };
             foreach (string bad in new[] { "x:y.txt", "x|y.txt", "" }) {
-                rename(bad);
+                rename(left, a, bad);
                 Assert.Equal("a.txt", a.Text);
                 Assert.True(File.Exists(P("left/a.txt")));
             }
-            rename("d.txt");
+            rename(left, a, "d.txt");
             Assert.Equal("d.txt", a.Text);
             Assert.True(File.Exists(P("left/d.txt")));
+            rename(left, leftSub, "sub2");
+            rename(right, rightSub, "sub3");
+            Assert.Equal(new[] { "sub2", "sub3" }, new[] { leftSub.Text, rightSub.Text });
+            Assert.True(Directory.Exists(P("left/sub2")) && Directory.Exists(P("right/sub3")));
         });
         Assert.Equal(new[] { "Node Label Edit", "Node Label Edit", "Node Label Edit" }, shown);
     }

@@ -2019,6 +2019,7 @@ EndRoutine:
             Dim local_Save As Boolean = b_Local
             RestoreOptions()
             ReadIniFile()
+            WriteDelta()
             b_Local = local_Save
             UpdateIniFile()
         End If
@@ -2035,6 +2036,7 @@ EndRoutine:
             Dim local_Save As Boolean = b_Local
             RestoreDefaultOptions()
             ReadIniFile()
+            WriteDelta()
             b_Local = local_Save
             UpdateIniFile()
         End If

@@ -66,6 +66,8 @@ Public Class frmRegister
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim oEULA As New frmEULA
         oEULA.ShowDialog()
+        ERM.sResource = "frmRegister"
+        ERM.sResource_Error = "error_Reg"
     End Sub
 
 

@@ -179,7 +179,7 @@ Public Class JobTests
         Reset()
         Dim f As frmMain = NewMain()
         Try
-            f.s_cbo_second = "4" : f.UpdateIniFile()
+            f.s_cbo_second = "4" : f.i_NumericUpDownHH = 1 : f.UpdateIniFile()
             Dim saved As List(Of String) = Answer(Sub() f.mnuSaveOptions.PerformClick(), DialogResult.OK)
             Assert.Equal(1, saved.Count)
             Assert.Contains(Res("frmMain", "EN", "sSaveOptionsMsg"), saved(0))
@@ -192,11 +192,13 @@ Public Class JobTests
             Assert.Equal(2, restored.Count)
             Assert.Equal("4", f.s_cbo_second)
             Assert.Equal("4", Ini("Precision"))
+            Assert.Equal({"+ 01h 00m", "4 sec"}, {f.lblDeltaText.Text, f.lblToleranceText.Text})
 
             Dim defaults As List(Of String) = Answer(Sub() f.mnuRestoreDefault.PerformClick(), DialogResult.Yes, DialogResult.OK)
             Assert.Equal(2, defaults.Count)
             Assert.Equal("2", f.s_cbo_second)
             Assert.Equal("2", Ini("Precision"))
+            Assert.Equal({" 00h 00m", "2 sec"}, {f.lblDeltaText.Text, f.lblToleranceText.Text})
         Finally
             Quit(f)
         End Try
@@ -270,13 +272,18 @@ Public Class JobTests
                 Sub() f.mnuRegister.PerformClick(),
                 New Action(Of Form)(
                     Sub(d)
+                        CType(d.Controls.Find("Button1", True)(0), Button).PerformClick()   ' the EULA, then back
+                        d.Controls.Find("txtReg", True)(0).Text = "short"
+                        CType(d.Controls.Find("btn_Register", True)(0), Button).PerformClick()
                         d.Controls.Find("txtReg", True)(0).Text = code
                         CType(d.Controls.Find("btn_Register", True)(0), Button).PerformClick()
                         d.Close()
                     End Sub),
-                DialogResult.OK)
-            Assert.Equal(2, texts.Count)
-            Assert.Equal(Res("error_reg", "EN", "002") & "|" & Res("error_reg", "EN", "011").Replace("%1", "Jane Doe"), texts(1))
+                DialogResult.OK, DialogResult.OK, DialogResult.OK)
+            Assert.Equal(4, texts.Count)
+            Assert.Equal(Res("frmAbout", "EN", "frmEULA"), texts(1))
+            Assert.Equal(Res("error_reg", "EN", "002") & "|" & Res("error_reg", "EN", "010"), texts(2))
+            Assert.Equal(Res("error_reg", "EN", "002") & "|" & Res("error_reg", "EN", "011").Replace("%1", "Jane Doe"), texts(3))
             Assert.Equal("Please register!", Register.s_registered)
             Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Dorvizo\synchrocopy\user"))
 

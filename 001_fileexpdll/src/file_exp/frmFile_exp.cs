@@ -1062,15 +1062,14 @@ namespace file_exp {
                     ex = GetResource("sBadchar") + " \\ / : ? > < | ";
                 } else {
                     try {
-                        // Only FileInfo.MoveTo is used, so renaming a folder node goes through the
-                        // file API.
+                        // Directory.Move renames a file or a folder node alike.
                         FileInfo fi = new FileInfo(curNodeT.FullPath);
                         // The new name is joined to the same folder, so this renames in place and
                         // never moves to another folder.
-                        fi.MoveTo(fi.DirectoryName + @"\" + e.Label.ToString());
+                        Directory.Move(fi.FullName, fi.DirectoryName + @"\" + e.Label.ToString());
                         e.Node.EndEdit(false);
                         this.blnRenameSuccess = true;
-                        ShowFile(fi.DirectoryName + @"\" + e.Label.ToString(), file_listViewT);
+                        if (e.Node.ImageIndex == 2) ShowFile(fi.DirectoryName + @"\" + e.Label.ToString(), file_listViewT);
                         txtFileName.Text = fi.DirectoryName + @"\" + e.Label.ToString();
 
                     } catch (Exception ex1) {
@@ -1130,10 +1129,10 @@ namespace file_exp {
                 } else {
                     try {
                         FileInfo fi = new FileInfo(curNodeS.FullPath);
-                        fi.MoveTo(fi.DirectoryName + @"\" + e.Label.ToString());
+                        Directory.Move(fi.FullName, fi.DirectoryName + @"\" + e.Label.ToString());
                         e.Node.EndEdit(false);
                         this.blnRenameSuccess = true;
-                        ShowFile(fi.DirectoryName + @"\" + e.Label.ToString(), file_listViewS);
+                        if (e.Node.ImageIndex == 2) ShowFile(fi.DirectoryName + @"\" + e.Label.ToString(), file_listViewS);
                         txtFileName.Text = fi.DirectoryName + @"\" + e.Label.ToString();
 
                     } catch (Exception ex1) {
