@@ -35,7 +35,6 @@ public class FileExplorerTests : IDisposable
         FileExplorer.sFilenameT = dir + "/right\\b.txt";   // mixed separators, as the program builds them
         var queue = new Queue<DialogResult>(answers);
         Exception failure = null;
-        Form shownForm = null;
         // Two timers: a timer does not tick again while its own Tick handler runs.
         var answer = new Timer { Interval = 100 };
         answer.Tick += (s, e) => {
@@ -49,7 +48,6 @@ public class FileExplorerTests : IDisposable
             Form f = Application.OpenForms.OfType<frmFile_exp>().FirstOrDefault(x => x.Visible);
             if (f == null) return;
             run.Stop();
-            shownForm = f;
             try { body(f); } catch (Exception ex) { failure = ex; }
             f.Close();
         };
@@ -58,7 +56,6 @@ public class FileExplorerTests : IDisposable
         FileExplorer.OpenForm(true, true, false);
         answer.Dispose();
         run.Dispose();
-        if (shownForm != null) shownForm.Dispose();   // OpenForm leaves it to the finalizer, which fails on Mono
         if (failure != null) throw new Exception(failure.Message, failure);
     }
 
@@ -91,6 +88,15 @@ public class FileExplorerTests : IDisposable
                 Assert.DoesNotContain("Undef", Texts(f));
             });
         }
+        Directory.CreateDirectory(P("left/empty"));
+        Explore(f => {                                                     // paths that stop at a leaf keep the selection
+            TreeView left = Get<TreeView>(f, "trwFileExplorerS");
+            TreeNode a = left.SelectedNode;
+            foreach (string missing in new[] { P("left/a.txt/x"), P("left/empty/none.txt") }) {
+                ((frmFile_exp)f).SearchFile(missing, left, true, false);
+                Assert.Same(a, left.SelectedNode);
+            }
+        });
     }
 
     [Fact]
@@ -107,6 +113,19 @@ public class FileExplorerTests : IDisposable
             Assert.Equal(2, Child(node, "a.txt").ImageIndex);
         }
         FileExplorer.bHidden = false;
+
+        string desktop = Environment.GetEnvironmentVariable("XDG_DESKTOP_DIR");
+        Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", P("desk"));
+        try {
+            File.WriteAllText(Directory.CreateDirectory(P("desk/sub")).FullName + "/d.txt", "d");
+            TreeView tree = new TreeView();
+            FileExplorer fe = new FileExplorer();
+            fe.CreateTree(tree);
+            TreeNode sub = Child(fe.EnumerateDirectory(tree.Nodes[0]), "sub");
+            Assert.Equal("d.txt", fe.EnumerateDirectory(sub).Nodes.Cast<TreeNode>().Single().Text);
+        } finally {
+            Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", desktop);
+        }
 
         Explore(f => {
             ListViewItem row = Get<ListView>(f, "file_listViewS").Items[0];
@@ -151,6 +170,32 @@ public class FileExplorerTests : IDisposable
             Assert.Null(a.TreeView);
         }, DialogResult.Yes, DialogResult.Yes, DialogResult.Yes, DialogResult.Yes);
         Assert.Equal(4, shown.Count);
+    }
+
+    [Fact]
+    public void EmptySpace_ClickThenMenuDeleteOrDrop_DoesNothing()
+    {
+        Explore(f => {
+            foreach (string side in new[] { "S", "T" }) {
+                TreeView tree = Get<TreeView>(f, "trwFileExplorer" + side);
+                tree.CollapseAll();
+                var blank = new System.Drawing.Point(tree.ClientSize.Width / 2, tree.ClientSize.Height - 4);
+                Assert.Null(tree.GetNodeAt(blank));
+                Call(f, "trwFileExplorer" + side + "_MouseDown", tree, new MouseEventArgs(MouseButtons.Right, 1, blank.X, blank.Y, 0));
+                tree.ContextMenuStrip.Show(tree, blank);
+                Assert.False(tree.ContextMenuStrip.Enabled);
+                tree.ContextMenuStrip.Close();
+                Call(f, "trwFileExplorer" + side + "_KeyDown", tree, new KeyEventArgs(Keys.Delete));
+                Call(f, "trwFileExplorer" + side + "_DoubleClick", tree, EventArgs.Empty);
+                if (side == "T") {
+                    var pt = tree.PointToScreen(blank);
+                    TreeNode a = new TreeNode("a.txt") { SelectedImageIndex = 2 };
+                    Call(f, "trwFileExplorerT_DragDrop", tree, new DragEventArgs(new DataObject(a), 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.Move));
+                }
+            }
+        });
+        Assert.Empty(shown);
+        Assert.True(File.Exists(P("left/a.txt")) && File.Exists(P("right/b.txt")));
     }
 
     [Fact]

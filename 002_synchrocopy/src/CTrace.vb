@@ -39,10 +39,16 @@ Public Class CTrace : Implements IDisposable
             System.Diagnostics.Trace.WriteLine(String.Concat(New String() {Now.ToShortDateString, " ", Now.ToLongTimeString, ";", sEnd}))
             Win32API.CloseHandle(Me.handle.ToInt32())
             handle = IntPtr.Zero
+            ' Closing the listener that Init added flushes it and frees the file; it then leaves
+            ' Trace.Listeners.
+            Dim oListener As System.Diagnostics.TraceListener = Trace.Listeners(Fichier)
+            If oListener IsNot Nothing Then
+                oListener.Close()
+                Trace.Listeners.Remove(oListener)
+            End If
         Else
-            ' A second Dispose throws instead of doing nothing, so each instance must be disposed
-            ' exactly once.
-            Throw New ObjectDisposedException("CTrace", "CTrace already disposed")
+            ' A second Dispose does nothing.
+            Exit Sub
         End If
         Me.disposed = True
     End Sub

@@ -228,7 +228,7 @@ Public Class DataGridComboBoxColumnStyle
 
         Combo.Text = String.Empty
         Dim r As Rectangle = Bounds
-        OldVal = Combo.Text
+        OldVal = GetText(GetColumnValueAtRow(Source, Rownum))
         If CellIsVisible Then
             ' Example: a 100x20 cell at (10,40) becomes a 96x19 combo at (12,41).
             Bounds.Offset(xMargin, yMargin)
@@ -294,11 +294,13 @@ Public Class DataGridComboBoxColumnStyle
         Dim Stp As String
 
         Stp = GetText(Value)
+        ' One line more than the line breaks found.
         While nHeight <> -1
-            nHeight = Stp.IndexOf("r\n", nHeight + 1)
+            nHeight = Stp.IndexOf(vbCrLf, nHeight)
+            If nHeight <> -1 Then nHeight += vbCrLf.Length
             nNbr += 1
         End While
-
+        Return Me.DataGridTableStyle.DataGrid.Font.Height * nNbr + yMargin
     End Function
     Protected Overloads Overrides Function GetPreferredSize( _
         ByVal g As Graphics, _

@@ -542,7 +542,7 @@ Module bas_public
         Dim strModif As String
         Dim strPeriod As String
         Dim intH As Integer
-        Dim attributes As Int16
+        Dim attributes As Integer
         Dim strFilename As String = ""
 
         Dim boolResult As Boolean
@@ -918,7 +918,7 @@ Module bas_public
         Dim strModif As String
         Dim strPeriod As String
         Dim intH As Integer
-        Dim attributes As Int16
+        Dim attributes As Integer
         Dim strFilename As String = ""
         Dim boolResult As Boolean
 
@@ -1049,8 +1049,8 @@ Module bas_public
                                                 Dim sniffer1 As System.IO.FileStream
                                                 Dim sniffer2 As System.IO.FileStream
                                                 ' Both files are opened with FileShare.None. If
-                                                ' either is in use, the IOException catch below ends
-                                                ' the scan of this folder.
+                                                ' either is in use, the IOException catch below skips
+                                                ' this file and the scan goes on.
                                                 sniffer1 = CreateOpenFileRead(strSourceDir & strFilename.ToLower)
                                                 sniffer2 = CreateOpenFileRead(strTargetDir & strFilename.ToLower)
 
@@ -1213,7 +1213,7 @@ here:
                         Exit Sub
                     Catch ex As IO.IOException
                         myTrace.WriteException(ex, b_debug)
-                        Exit Sub
+                        Continue For
                     Catch ex As UnauthorizedAccessException
                         myTrace.WriteException(ex, b_debug)
 

@@ -54,7 +54,9 @@ Public Class frmExt
         Dim cmstyleItemType As DataGridColumnStyle
         Dim h As Integer
         Dim mytext As SizeF
-        mytext = Graphics.FromHwnd(Me.Handle).MeasureString(Me.Text = "ABCDEFGHIJKLMNOPQRSTUVWXYZ", Me.Font)
+        Using g As Graphics = Graphics.FromHwnd(Me.Handle)
+            mytext = g.MeasureString(Me.Text = "ABCDEFGHIJKLMNOPQRSTUVWXYZ", Me.Font)
+        End Using
         h = CInt(mytext.Width / 26)
         Dim myCurrencyManager As CurrencyManager = Me.BindingContext(dsIni_ext, "extension")
         boxstylemain = New DataGridTableStyle

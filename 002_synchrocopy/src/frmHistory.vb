@@ -18,7 +18,12 @@ Public Class frmHistory
         ' The schema types X as a number, so the view sorts 1, 2, ... 10 in that order.
         Dim dsLocation As New DataSet()
         dsLocation.ReadXmlSchema("location.xsd")
-        dsLocation.ReadXml(sPathUserSetting & "location.xml")
+        Try
+            dsLocation.ReadXml(sPathUserSetting & "location.xml")
+        Catch ex As Exception
+            ' A missing or unreadable file is told as at the start, and the list stays empty.
+            MsgBox(ERM.getErrorString("030") & vbCrLf & ex.GetType.ToString, MsgBoxStyle.Exclamation, ERM.getErrorString("002"))
+        End Try
         Dim view As DataView = dsLocation.Tables("location").DefaultView
         view.Sort = "X"
         For Each drv As DataRowView In view

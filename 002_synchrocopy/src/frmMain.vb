@@ -49,9 +49,8 @@ Public Class frmMain
 
     Private sPathUserSetting As String
     ''' <summary>
-    ''' Holds location.xml after Init_Combos, and holds the sync_file table only after Populate_List
-    ''' or Copy_Routine has loaded SyncWrk.xml. ShowNumber and Button_Copy_Click need the sync_file
-    ''' contents.
+    ''' Holds the sync_file table only after Populate_List or Copy_Routine has loaded SyncWrk.xml.
+    ''' ShowNumber and Button_Copy_Click need the sync_file contents.
     ''' </summary>
     Private dsSync As DataSet     'resultat ajusté
     Private dsCombo As DataSet
@@ -759,7 +758,8 @@ Public Class frmMain
     End Sub
 
     Private Sub Init_Combos()
-        dsSync = New DataSet()
+        ' Its own DataSet: the field dsSync keeps the listed files for ShowNumber and Copy.
+        Dim dsSync As New DataSet()
 
         dsSync.ReadXmlSchema("location.xsd")
 
@@ -778,6 +778,8 @@ Public Class frmMain
         Catch ex As Exception
             MsgBox(getErrorString("030") & vbCrLf & ex.GetType.ToString, MsgBoxStyle.Exclamation, getErrorString("002"))
         End Try
+        ' A missing or unreadable file leaves the empty table of location.xsd.
+        If view Is Nothing Then view = dsSync.Tables("location").DefaultView
 
         Dim hs1 As ArrayList = New ArrayList
         Dim hs2 As ArrayList = New ArrayList
@@ -1022,6 +1024,8 @@ Public Class frmMain
                         iIncrement = iIncrement + 1
                     Else
                         f.CopyTo(sTo & sFilename, False)
+                        blnCopy = True
+                        iIncrement = iIncrement + 1
                     End If
                     myTraceb.WriteLine(";" & "OK")
                     ' The view is live and filtered on "*=>". Translate passes updResult copied
@@ -1187,6 +1191,9 @@ EndRoutine:
         ' write.
         dsSync.Tables("sync_file").AcceptChanges()
         dsSync.WriteXml(sPathUserSetting & "temp\SyncWrk.xml")
+        ' The worker filters and edits these rows, so the grid stays hidden until Populate_List
+        ' shows it again.
+        DataGrid1.Hide()
 
         resultLabel.Text = String.Empty
         highestPercentageReached = 0
@@ -2446,7 +2453,7 @@ EndRoutine:
 
             ' An empty path tells FileExplorer that the file is absent on that side.
             If struct.Length > 0 Then file_exp.FileExplorer.sFilenameS = sPath & sFilename Else file_exp.FileExplorer.sFilenameS = ""
-            If also.Length > 0 Then file_exp.FileExplorer.sFilenameT = cbo_to.Text & sFilename Else file_exp.FileExplorer.sFilenameT = ""
+            If also.Length > 0 Then file_exp.FileExplorer.sFilenameT = cbo_to.Text & sTmp.Substring(cbo_from.Text.Length) Else file_exp.FileExplorer.sFilenameT = ""
             file_exp.FileExplorer.bHidden = bln_Hidden
             file_exp.FileExplorer.bSystem = bln_System
             file_exp.FileExplorer.sLang = sLang

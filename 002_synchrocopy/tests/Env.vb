@@ -55,7 +55,7 @@ Friend Module Env
         DropListeners()
     End Sub
 
-    ''' <summary>CTrace adds a listener per session and never removes it.</summary>
+    ''' <summary>CTrace adds a listener per session and removes it only when it is disposed.</summary>
     Public Sub DropListeners()
         For Each l As TraceListener In Trace.Listeners.OfType(Of TextWriterTraceListener).ToArray()
             Trace.Listeners.Remove(l)

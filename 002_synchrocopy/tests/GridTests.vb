@@ -103,6 +103,15 @@ Public Class GridTests
             Assert.Single(texts)
             Assert.Contains("Authorised Status =>", texts(0))
             Assert.Equal("Updated =>", CStr(f.DataGrid1(rowNewer, 5)))
+
+            ' The row height asked of the column: an empty cell is one line, a line break adds one.
+            Dim col As DataGridColumnStyle = f.DataGrid1.TableStyles(0).GridColumnStyles(5)
+            Dim height As MethodInfo = GetType(DataGridComboBoxColumnStyle).GetMethod("GetPreferredHeight", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Using g As Drawing.Graphics = f.DataGrid1.CreateGraphics()
+                Dim one As Integer = CInt(height.Invoke(col, {g, ""}))
+                Assert.True(one > 0)
+                Assert.True(CInt(height.Invoke(col, {g, "a" & vbCrLf & "b"})) > one)
+            End Using
         Finally
             Quit(f)
         End Try

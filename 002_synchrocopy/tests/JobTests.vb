@@ -34,6 +34,17 @@ Public Class JobTests
             Assert.Equal("EN", Ini("Lang"))
             Assert.True(Directory.Exists(Path.Combine(Settings, "temp")))
             Assert.True(Directory.Exists(Path.Combine(Settings, "log")))
+            Quit(f)
+
+            File.Delete(Path.Combine(Settings, "location.xml"))                ' a lost folder list: told, then empty combos
+            f = New frmMain
+            texts = Answer(Sub() f.Show(), DialogResult.OK)
+            Assert.Equal({Res("error", "EN", "002") & "|" & Res("error", "EN", "030") & vbCrLf & GetType(FileNotFoundException).ToString}, texts)
+            Assert.True(f.Visible)
+            Assert.Equal(0, f.cbo_from.Items.Count)
+            texts = Answer(Sub() f.mnuRecentFolders.PerformClick(), DialogResult.OK, DialogResult.Cancel)
+            Assert.Equal({Res("error", "EN", "002") & "|" & Res("error", "EN", "030") & vbCrLf & GetType(FileNotFoundException).ToString,
+                          Res("frmHistory", "EN", "frmHistory")}, texts)
         Finally
             Quit(f)
         End Try
@@ -70,6 +81,10 @@ Public Class JobTests
             Assert.Equal(expected, Rows(grid))
             Assert.True(f.DataGrid1.Visible)
             Assert.StartsWith("3 " & Res("frmMain", "EN", "sFilestoCopy") & "  |  1 " & Res("frmMain", "EN", "sFilestoDelete"), f.resultLabel.Text)
+
+            Answer(Sub() f.mnuExt.PerformClick(), DialogResult.Cancel)       ' the Extensions dialog keeps the list
+            Quiet(Sub() CallPrivate(f, "ShowNumber"))
+            Assert.StartsWith("3 " & Res("frmMain", "EN", "sFilestoCopy"), f.resultLabel.Text)
         Finally
             Quit(f)
         End Try
@@ -405,11 +420,11 @@ Public Class JobTests
                 tr.WriteException(ex, True)
             End Try
             tr.Dispose()
-            Trace.Flush()
 
             Dim file As String = Path.Combine(Settings, "log", "sc_" & Now.ToString("yyyyMMdd") & ".csv")
             Dim text As String
-            Using r As New StreamReader(New FileStream(file, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            ' Opened for writing with no sharing: Dispose has closed the log.
+            Using r As New StreamReader(New FileStream(file, FileMode.Open, FileAccess.ReadWrite, FileShare.None))
                 text = r.ReadToEnd()
             End Using
             Assert.Contains(";Session started", text)

@@ -44,6 +44,25 @@ Public Class RuleTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CheckTarGetDir_SkipsAFileInUseAndMatchesTheRest()
+        Reset()
+        Dim src As String = NewDir(), tgt As String = NewDir()
+        For Each name As String In {"a.txt", "b.txt", "c.txt"}
+            MakeFile(src, name, name, T)
+            MakeFile(tgt, name, name, T)
+        Next
+        Dim w As BackgroundWorker = Worker(), e As New DoWorkEventArgs(Nothing), tr As New CTrace
+        Dim inUse As String = Path.GetFileName(Directory.GetFiles(tgt)(0))   ' the first the scan meets
+        Using New FileStream(Path.Combine(tgt, inUse), FileMode.Open, FileAccess.Read, FileShare.Read)
+            Quiet(Sub()
+                      LoadDirToXML(src & "\", False, 0, "*.txt", w, e, tr, False)
+                      CheckTarGetDir(True, True, False, True, src & "\", tgt & "\", False, False, False, 2, "*.txt", w, e, tr, False, 0)
+                  End Sub)
+        End Using
+        Assert.Equal({inUse}, Statuses().Keys.ToArray())
+    End Sub
+
     <Theory>
     <InlineData(0, "*.txt", "a.txt")>
     <InlineData(2, "*.txt", ".h.txt a.txt")>
@@ -167,14 +186,22 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub CopyRoutine_LeavesTheTargetWhenOverwriteIsRefused()
+    Public Sub CopyRoutine_WithOverwriteOff_CountsNewFilesAndLeavesARefusedTarget()
         Reset()
         Dim f As frmMain = NewMain()
         Try
             Dim src As String = NewDir(), tgt As String = NewDir()
+            MakeFile(src, "g.txt", "g", T)
+            f.bln_New = True : f.bln_NewCopy = True
+            f.bln_Upd = True : f.bln_Delete = False : f.bln_Overwrite = False : f.s_cbo_second = "2"
+            RefreshList(f, src, tgt)
+            Dim result As String = Nothing
+            Quiet(Sub() result = CStr(CallPrivate(f, "Copy_Routine", Worker(), New DoWorkEventArgs(Nothing))))
+            Assert.Equal("g", File.ReadAllText(Path.Combine(tgt, "g.txt")))
+            Assert.Contains("1 " & Res("error", "EN", "039") & " " & tgt & "\", result)
+
             MakeFile(src, "f.txt", "new", T)
             MakeFile(tgt, "f.txt", "old", T.AddHours(-1))
-            f.bln_Upd = True : f.bln_Delete = False : f.bln_Overwrite = False : f.s_cbo_second = "2"
             RefreshList(f, src, tgt)
             Assert.Equal("Updated =>", Statuses()("f.txt"))
 

@@ -33,6 +33,7 @@ namespace file_exp
 			// ShowDialog blocks until the form closes, and the method returns true whatever the
 			// dialog's result.
 			f.ShowDialog();
+			f.Dispose();
 			return true;
 		}
 
@@ -130,9 +131,11 @@ namespace file_exp
 				String   d = "";
 				DirectoryInfo currentDir;
 				
-				// Only the desktop root carries this tag. The loop below skips s[0] because that
-				// segment is the node's display text, not a folder name.
-				if(parentNode.Tag + "" == "Desktop") {
+				// Only the desktop root carries this tag, so it is read from the node's root. The loop
+				// below skips s[0] because that segment is the desktop's display text, not a folder name.
+				TreeNode rootNode = parentNode;
+				while(rootNode.Parent != null) rootNode = rootNode.Parent;
+				if(rootNode.Tag + "" == "Desktop") {
 					d = Microsoft.VisualBasic.FileIO.SpecialDirectories.Desktop + "\\";
 					for(int i=1; i<s.Length; i++) {
 						d = d + s[i] + "\\";

@@ -587,11 +587,13 @@ namespace file_exp {
                 for (i = 0; i < sArray.Length; i++) {
 
                     if (i > 0) {
-                        // A leaf has no FirstNode, so TN is null and the loop below throws.
+                        // A leaf has no FirstNode: the rest of the path cannot match, and the
+                        // FullPath check below reports it as not found.
                         TN = tnSel.FirstNode;
                     } else
 
                              TN = tnSel;
+                    if (TN == null) break;
                   
                    // When no sibling matches, tnSel stays at the last matched level, and the
                    // FullPath check below then reports the path as not found.
@@ -733,6 +735,9 @@ namespace file_exp {
 
                     TN = (System.Windows.Forms.TreeNode)e.Data.GetData("System.Windows.Forms.TreeNode");
 
+                    // A drop onto empty space below the last node has no target folder.
+                    if (Selected == null) return;
+
                     // Dropping onto a file node targets the folder that holds it, so the file
                     // lands beside that file rather than inside it.
                     if (Selected.SelectedImageIndex == 2) Selected = Selected.Parent; // copy to parent
@@ -870,8 +875,9 @@ namespace file_exp {
             MessageBox.Show("OK " + curNodeS.Text);
         }
         private void contextMenuStripTVS_Opening(object sender, System.ComponentModel.CancelEventArgs e) {
-            // The desktop node is marked by its Tag; its whole context menu is disabled.
-            if (curNodeS.Tag + "" == "Desktop") {
+            // The desktop node is marked by its Tag; its whole context menu is disabled, as it is
+            // after a right-click on empty space, which leaves no current node.
+            if (curNodeS == null || curNodeS.Tag + "" == "Desktop") {
                 contextMenuStripTVS.Enabled = false;
                
             } else {
@@ -903,7 +909,7 @@ namespace file_exp {
         }
 
         private void contextMenuStripTVT_Opening(object sender, System.ComponentModel.CancelEventArgs e) {
-            if (curNodeT.Tag + "" == "Desktop") {
+            if (curNodeT == null || curNodeT.Tag + "" == "Desktop") {
                 contextMenuStripTVT.Enabled = false;
 
             } else {
@@ -1010,7 +1016,7 @@ namespace file_exp {
         }
         
         private void trwFileExplorerS_DoubleClick(object sender, System.EventArgs e) {
-            if (curNodeS.SelectedImageIndex == 2) {
+            if (curNodeS != null && curNodeS.SelectedImageIndex == 2) {
                 if (curNodeS.FullPath.Length > 0) {
                     try {
                         Process.Start(curNodeS.FullPath);
@@ -1022,7 +1028,7 @@ namespace file_exp {
         }
 
         private void trwFileExplorerT_DoubleClick(object sender, System.EventArgs e) {
-            if (curNodeT.SelectedImageIndex == 2) {
+            if (curNodeT != null && curNodeT.SelectedImageIndex == 2) {
                 if (curNodeT.FullPath.Length > 0) {
                     try {
                         Process.Start(curNodeT.FullPath);
@@ -1089,6 +1095,7 @@ namespace file_exp {
         }
 
         private void trwFileExplorerT_KeyDown(object sender, System.Windows.Forms.KeyEventArgs e) {
+            if (e.KeyCode == Keys.Delete && curNodeT == null) return;
             if (e.KeyCode == Keys.Delete && curNodeT.SelectedImageIndex == 2) {
                 deleteFile(curNodeT);
             } else
@@ -1099,6 +1106,7 @@ namespace file_exp {
         }
 
         private void trwFileExplorerS_KeyDown(object sender, System.Windows.Forms.KeyEventArgs e) {
+            if (e.KeyCode == Keys.Delete && curNodeS == null) return;
             if (e.KeyCode == Keys.Delete && curNodeS.SelectedImageIndex == 2) {
                 deleteFile(curNodeS);
             } else
