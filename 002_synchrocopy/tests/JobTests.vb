@@ -38,13 +38,13 @@ Public Class JobTests
 
             File.Delete(Path.Combine(Settings, "location.xml"))                ' a lost folder list: told, then empty combos
             f = New frmMain
+            Dim lost As String = Res("error", "EN", "002") & "|" & Res("error", "EN", "030") & vbCrLf & GetType(FileNotFoundException).ToString
             texts = Answer(Sub() f.Show(), DialogResult.OK)
-            Assert.Equal({Res("error", "EN", "002") & "|" & Res("error", "EN", "030") & vbCrLf & GetType(FileNotFoundException).ToString}, texts)
+            Assert.Equal({lost}, texts)
             Assert.True(f.Visible)
             Assert.Equal(0, f.cbo_from.Items.Count)
             texts = Answer(Sub() f.mnuRecentFolders.PerformClick(), DialogResult.OK, DialogResult.Cancel)
-            Assert.Equal({Res("error", "EN", "002") & "|" & Res("error", "EN", "030") & vbCrLf & GetType(FileNotFoundException).ToString,
-                          Res("frmHistory", "EN", "frmHistory")}, texts)
+            Assert.Equal({lost, Res("frmHistory", "EN", "frmHistory")}, texts)
         Finally
             Quit(f)
         End Try
