@@ -425,6 +425,8 @@ Public Class DataGridComboBoxColumnStyle
             Me.DataGridTableStyle.ForeColor)
 
         PaintText(g, Bounds, Text, BackBrush, ForeBrush, AlignToRight)
+        BackBrush.Dispose()
+        ForeBrush.Dispose()
     End Sub
 
     Private Overloads Sub PaintText( _
@@ -461,6 +463,7 @@ Public Class DataGridComboBoxColumnStyle
         g.FillRectangle(BackBrush, LayoutRectangle)
         LayoutRectangle.Offset(0, yMargin)
         LayoutRectangle.Height -= yMargin
+        r = LayoutRectangle
         g.DrawString(Text, Me.DataGridTableStyle.DataGrid.Font, ForeBrush, r, format)
         format.Dispose()
     End Sub

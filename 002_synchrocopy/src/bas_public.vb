@@ -1052,10 +1052,12 @@ Module bas_public
                                                 ' either is in use, the IOException catch below skips
                                                 ' this file and the scan goes on.
                                                 sniffer1 = CreateOpenFileRead(strSourceDir & strFilename.ToLower)
-                                                sniffer2 = CreateOpenFileRead(strTargetDir & strFilename.ToLower)
-
-                                                ReadFileByByte(sniffer1, bData)
-                                                sniffer1.Close()
+                                                Try
+                                                    sniffer2 = CreateOpenFileRead(strTargetDir & strFilename.ToLower)
+                                                    ReadFileByByte(sniffer1, bData)
+                                                Finally
+                                                    sniffer1.Close()
+                                                End Try
                                                 ReadFileByByte(sniffer2, bData2)
                                                 sniffer2.Close()
 
@@ -1107,10 +1109,12 @@ here:
                                                     Dim sniffer1 As System.IO.FileStream
                                                     Dim sniffer2 As System.IO.FileStream
                                                     sniffer1 = CreateOpenFileRead(strSourceDir & strFilename.ToLower)
-                                                    sniffer2 = CreateOpenFileRead(strTargetDir & strFilename.ToLower)
-
-                                                    ReadFileByByte(sniffer1, bData)
-                                                    sniffer1.Close()
+                                                    Try
+                                                        sniffer2 = CreateOpenFileRead(strTargetDir & strFilename.ToLower)
+                                                        ReadFileByByte(sniffer1, bData)
+                                                    Finally
+                                                        sniffer1.Close()
+                                                    End Try
                                                     ReadFileByByte(sniffer2, bData2)
                                                     sniffer2.Close()
 

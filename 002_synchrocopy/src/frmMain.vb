@@ -581,8 +581,8 @@ Public Class frmMain
                     Return sResult
                 End If
                 ' The tolerance text is converted to Long with CType. A non-numeric value throws
-                ' and lands in the generic handler below, which shows a message and returns an
-                ' empty result without setting e.Cancel. bln_NewCopy is passed negated.
+                ' and lands in the generic handler below, which shows a message, sets e.Cancel and
+                ' returns an empty result. bln_NewCopy is passed negated.
                 If CheckTarGetDir(bln_New, bln_Upd, bln_UpdContent, bln_IdenticalContent, sFrom, sTo, bln_Delete, bln_Subfolder, bln_NewCopy = False, CType(s_cbo_second, Long), sWildcard, worker, e, myTraceb, bln_debug, iAttr) = False Then
                     sResult = getErrorString("003")
                     e.Cancel = True
@@ -592,6 +592,7 @@ Public Class frmMain
                 sResult = getErrorString("003")
             Catch ex As Exception
                 MsgBox(ex.Message & ControlChars.NewLine & ex.Source, MsgBoxStyle.Critical, "Refresh_List0")
+                e.Cancel = True
             End Try
         End If
         Return sResult
@@ -1500,6 +1501,7 @@ EndRoutine:
             Dim myGraphics As Graphics = Graphics.FromHwnd(Me.Handle)
             Dim sTarget As String = "ABCDEFGHIJKLMNOPQRSTUVWXYZ"
             Dim sizF As SizeF = myGraphics.MeasureString(sTarget, Me.Font)
+            myGraphics.Dispose()
             ' Average character width of the form font. Example: if the alphabet measures 182 px,
             ' sizeFont is 7, and the file name column is 7 * 41.5 = 290.5, rounded to 290.
             Dim sizeFont As Integer = CType(sizF.Width / sTarget.Length, Integer)
@@ -2116,6 +2118,7 @@ EndRoutine:
             For Each s As String In al
                 If s = sTmp2 Then
                     SortedView(intI).Delete()
+                    Exit For
                 End If
             Next
         Next
