@@ -151,11 +151,11 @@ namespace file_exp
 
                 // Enumerate directories
 				foreach (DirectoryInfo dirInfo in currentDir.GetDirectories()) {
-					FileAttributes systexAttri = dirInfo.Attributes;
+					FileAttributes attrib = dirInfo.Attributes;
 					// System and hidden items are filtered through the static flags, so a change
 					// applies from the next expansion onward.
-					if( !_bSystem && (systexAttri & FileAttributes.System) == FileAttributes.System) continue;
-					if( !_bHidden && (systexAttri & FileAttributes.Hidden) == FileAttributes.Hidden) continue;
+					if( !_bSystem && (attrib & FileAttributes.System) == FileAttributes.System) continue;
+					if( !_bHidden && (attrib & FileAttributes.Hidden) == FileAttributes.Hidden) continue;
 					
 					TreeNode dirNode = new TreeNode();
 					dirNode.Text = dirInfo.Name;
@@ -165,9 +165,9 @@ namespace file_exp
 
                 // Enumarate files in directory
 				foreach (FileInfo fileInfo in currentDir.GetFiles()) {
-					FileAttributes systexAttri = fileInfo.Attributes;
-					if( !_bSystem && (systexAttri & FileAttributes.System) == FileAttributes.System) continue;
-					if( !_bHidden && (systexAttri & FileAttributes.Hidden) == FileAttributes.Hidden) continue;
+					FileAttributes attrib = fileInfo.Attributes;
+					if( !_bSystem && (attrib & FileAttributes.System) == FileAttributes.System) continue;
+					if( !_bHidden && (attrib & FileAttributes.Hidden) == FileAttributes.Hidden) continue;
 					
 					TreeNode fileNode = new TreeNode();
 					fileNode.Text        = fileInfo.Name;

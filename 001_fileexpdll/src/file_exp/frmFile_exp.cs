@@ -475,10 +475,8 @@ namespace file_exp {
         /// </summary>
         private string GetResource(string strString) {
 
-            string sres = "";
+            string sres = rmFileExp.GetString(strString);
 
-              sres = rmFileExp.GetString(strString);
-          
             // Appending "" turns a null result from GetString into an empty string, so a missing
             // key shows "Undef" instead of throwing later.
             if ((sres + "") == "") sres = "Undef";
@@ -488,9 +486,8 @@ namespace file_exp {
 
          private void SetResource () {
 
-            string sl = sLang;
             // Any code other than FR or ES, including null, falls back to the English table.
-            switch (sl) {
+            switch (sLang) {
                 case "FR":
                     rmFileExp = new ResourceManager(@"file_exp_dll.trans_FR", Assembly.GetAssembly(typeof(frmFile_exp)));
                     break;
@@ -578,9 +575,7 @@ namespace file_exp {
             string sTreenode = string.Empty;   
                
 
-                string Replace = @"\";
-                char[] Split = Replace.ToCharArray();
-                string[] sArray = sFile.Split(Split);
+                string[] sArray = sFile.Split('\\');
                 // The search assumes at least one root node exists; an empty tree throws here.
                 TreeNode tnSel = myTreeview.Nodes[0];
                
@@ -612,7 +607,6 @@ namespace file_exp {
                     }
                 }
 
-                string tt = tnSel.Text;
                 // The match counts only when the whole path was found, not just a prefix of it.
                 if (tnSel.FullPath.ToLower().Replace(@"\\", @"\") == sFile) {
 
@@ -640,9 +634,8 @@ namespace file_exp {
             // text; a folder with no children at all would make Nodes[0] throw here.
             if (e.Node.Nodes[0].Text == "") // that means node bot expanded
             {
-                // The returned node is not used; EnumerateDirectory is called for its effect of
-                // filling e.Node's children.
-                TreeNode TN = fe.EnumerateDirectory(e.Node);
+                // EnumerateDirectory fills e.Node's children.
+                fe.EnumerateDirectory(e.Node);
             }
         }
        
@@ -1072,11 +1065,11 @@ namespace file_exp {
                         FileInfo fi = new FileInfo(curNodeT.FullPath);
                         // The new name is joined to the same folder, so this renames in place and
                         // never moves to another folder.
-                        Directory.Move(fi.FullName, fi.DirectoryName + @"\" + e.Label.ToString());
+                        Directory.Move(fi.FullName, fi.DirectoryName + @"\" + e.Label);
                         e.Node.EndEdit(false);
                         this.blnRenameSuccess = true;
-                        if (e.Node.ImageIndex == 2) ShowFile(fi.DirectoryName + @"\" + e.Label.ToString(), file_listViewT);
-                        txtFileName.Text = fi.DirectoryName + @"\" + e.Label.ToString();
+                        if (e.Node.ImageIndex == 2) ShowFile(fi.DirectoryName + @"\" + e.Label, file_listViewT);
+                        txtFileName.Text = fi.DirectoryName + @"\" + e.Label;
 
                     } catch (Exception ex1) {
                         ex = ex1.GetType() + "\n" + ex1.Message;
@@ -1137,11 +1130,11 @@ namespace file_exp {
                 } else {
                     try {
                         FileInfo fi = new FileInfo(curNodeS.FullPath);
-                        Directory.Move(fi.FullName, fi.DirectoryName + @"\" + e.Label.ToString());
+                        Directory.Move(fi.FullName, fi.DirectoryName + @"\" + e.Label);
                         e.Node.EndEdit(false);
                         this.blnRenameSuccess = true;
-                        if (e.Node.ImageIndex == 2) ShowFile(fi.DirectoryName + @"\" + e.Label.ToString(), file_listViewS);
-                        txtFileName.Text = fi.DirectoryName + @"\" + e.Label.ToString();
+                        if (e.Node.ImageIndex == 2) ShowFile(fi.DirectoryName + @"\" + e.Label, file_listViewS);
+                        txtFileName.Text = fi.DirectoryName + @"\" + e.Label;
 
                     } catch (Exception ex1) {
                         ex = ex1.GetType() + "\n" + ex1.Message;
