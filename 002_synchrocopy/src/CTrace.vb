@@ -90,7 +90,6 @@ Public Class CTrace : Implements IDisposable
         ' The file name is fixed when Init runs, so a session crossing midnight keeps writing to
         ' the file of its start day.
         Dim Fichier_trace As String = s_log_file("csv")
-        Dim tab_girafe(11, 3) As String
         Init_lang(sLang)
 
         ' Each call appends another "csv" and adds another listener, so calling Init twice
@@ -116,9 +115,9 @@ Public Class CTrace : Implements IDisposable
 
 
         Try
-            Dim louis As New FileInfo(Fichier_trace)
-            Dim roger As FileStream = louis.OpenWrite
-            roger.Dispose()
+            Dim oFile As New FileInfo(Fichier_trace)
+            Dim oStream As FileStream = oFile.OpenWrite
+            oStream.Dispose()
             Return True
         Catch ex As IO.IOException
             MessageBox.Show(ex.Message, ERM.getErrorString("002"), _

@@ -53,7 +53,6 @@ Public Class ERM
                 ' Base name is "synchrocopy.<resource>_<lang>", e.g. "synchrocopy.frmRegister_FR".
                 _RM = New ResourceManager("synchrocopy." & sResource & "_" & sLang, GetType(ERM).Assembly)
             Catch ex As Exception
-                Dim i As String = ex.Message
                 MessageBox.Show(ex.Message, "Error in resource synchrocopy." & sResource & "_" & sLang)
 
             End Try
@@ -65,7 +64,6 @@ Public Class ERM
             Try
                 _RM_error = New ResourceManager("synchrocopy." & sResource_Error & "_" & sLang, GetType(ERM).Assembly)
             Catch ex As Exception
-                Dim i As String = ex.Message
                 MessageBox.Show(ex.Message, "Error in resource synchrocopy." & sResource_Error & "_" & sLang)
             End Try
         End If
