@@ -327,7 +327,6 @@ Module bas_public
                 If intEndSub - intStartSub - bytDelimOffset = 0 Then
                     arrRet.Add(String.Empty)
                 Else
-                    Dim downleft As String = sEntry.Substring(intStartSub + bytDelimOffset, intEndSub - intStartSub - bytDelimOffset)
                     ' add substring to arraylist
                     arrRet.Add(sEntry.Substring(intStartSub + bytDelimOffset, intEndSub - intStartSub - bytDelimOffset))
                 End If
@@ -335,9 +334,7 @@ Module bas_public
             ' reset loop variables
             intStartSub = intEndSub
         Loop
-        ' resize and copy array
-        ReDim sarrRet(arrRet.Count)
-        ' The ArrayList contents replace the array sized by ReDim.
+        ' copy array
         sarrRet = arrRet.ToArray(GetType(System.String))
 
         Return sarrRet
@@ -413,7 +410,6 @@ Module bas_public
         di = New System.IO.DirectoryInfo(strBase)
         If Not (di.Exists) Then   ' dir exists
             ' root|base|path
-            Dim strSub As String
             ' List of the folders
             Dim arrPath() As String = strBase.Split("\".ToCharArray)
             ' Index 0 is the drive, so creation starts at index 1. Example: "C:\Data\a\b" creates
@@ -538,7 +534,6 @@ Module bas_public
     Public Sub GetFileFrom(ByVal strDirname As String, ByVal strSourceDir As String, ByVal blnSubdir As Boolean, ByVal attrTemplate As Int16, ByVal sWildcard As String, ByVal worker As System.ComponentModel.BackgroundWorker, ByVal e As System.ComponentModel.DoWorkEventArgs, ByVal myTrace As CTrace, ByVal b_debug As Boolean)
         Dim lngDate As Long
         Dim dtmModif As DateTime
-        Dim strlength As String
         Dim strModif As String
         Dim strPeriod As String
         Dim intH As Integer
@@ -615,7 +610,6 @@ Module bas_public
                 If boolResult Then
 
                     Dim strSize As String = fi.Length.ToString()
-                    Dim strTime As String = fi.LastWriteTime.TimeOfDay.Hours.ToString
                     dtmModif = fi.LastWriteTime
                     lngDate = dtmModif.Ticks
                     strModif = dtmModif.ToString
@@ -630,7 +624,7 @@ Module bas_public
                     intCpt += 1
                     objxmlTW.WriteAttributeString("id", intCpt.ToString)
 
-                    strFilename = fi.FullName.ToString
+                    strFilename = fi.FullName
                     ' Relative to the source root. Example: root "C:\Src\" and "C:\Src\a\b.txt"
                     ' give "a\b.txt". It is joined to either root again when opening files.
                     strFilename = strFilename.Substring(strSourceDir.Length)
@@ -706,13 +700,10 @@ Module bas_public
                                    ByVal myTrace As CTrace, _
                                    ByVal b_debug As Boolean, _
                                    ByVal attrTemplate As Int16) As Boolean
-        Dim l As Long
         Dim nod As Xml.XmlNodeList
-        Dim node As Xml.XmlNode
         Dim myNS As Xml.XmlNamespaceManager
         Dim strDate As String
         Dim dtmCurrentDate As DateTime
-        Dim lngDateTest As Long
 
 
         ' Exit Function before any assignment returns False, the Boolean default.
@@ -913,7 +904,6 @@ Module bas_public
         Dim bData() As Byte    ' new file to copy
         Dim bData2() As Byte   ' old file
         Dim lngDate As Long
-        Dim dtmModif As DateTime
         Dim strlength As String
         Dim strModif As String
         Dim strPeriod As String
@@ -978,7 +968,7 @@ Module bas_public
                 strlength = fi.Length.ToString()
                 intCpt += 1
                 Dim strFilenameLC As String
-                strFilename = fi.FullName.ToString
+                strFilename = fi.FullName
                 strFilename = strFilename.Substring(strTargetDir.Length)
 
                 ' Lookups must build the same key that GetFileFrom stored: lower case with
@@ -1033,7 +1023,7 @@ Module bas_public
                                 Dim strStatus As e_compar = e_compar.e_undef  ' NEW case non existing
                                 If strStatus = e_compar.e_undef Then
                                     ' No status applied
-                                    Dim dbl As Long = CLng((sFromDate - lngDate) / 10000000 + iDeltaTime)
+                                    Dim dbl As Long = CLng((sFromDate - lngDate) / TimeSpan.TicksPerSecond + iDeltaTime)
                                     If Math.Abs(dbl) <= lngPrecision Then
                                         ' Time is in the precision borders (lngPrecision is in Seconds)
                                         ' to check strlength (size of file)
@@ -1268,7 +1258,7 @@ here:
     ''' <returns>Difference in secondes</returns>
     Public Function myDateDiff(ByVal dateBefore As Date, ByVal dateAfter As Date) As Double
         ' Example: 25,000,000 ticks apart gives 2.5. A negative result means dateAfter is earlier.
-        myDateDiff = CDbl(dateAfter.Ticks - dateBefore.Ticks) / 10 ^ 7
+        myDateDiff = CDbl(dateAfter.Ticks - dateBefore.Ticks) / TimeSpan.TicksPerSecond
     End Function
 
     ''' <summary>
@@ -1292,7 +1282,7 @@ here:
         Dim jj As Long
         ' Local time minus UTC, in whole hours. Example: LastWriteTime 10:00 with UTC 08:00 gives
         ' +2. Partial hours are rounded.
-        jj = CLng((dateAfter.Ticks - dateBefore.Ticks) / 10 ^ 7)
+        jj = CLng((dateAfter.Ticks - dateBefore.Ticks) / TimeSpan.TicksPerSecond)
         ' heure
         jj = CLng(jj / 3600)
         DateDiff_H = CInt(jj)
