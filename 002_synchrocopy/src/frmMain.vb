@@ -492,7 +492,6 @@ Public Class frmMain
             e.Cancel = True
             sResult = "Canceled 01!"
         Else
-            Dim sDelta As String
             ' Math.Abs keeps the digits unsigned, so the sign comes only from s_cbo_plus. Example:
             ' HH = 2, MM = 5 and s_cbo_plus "-" give sDeltaTime "-02:05" and iDeltaTime -(2 * 3600
             ' + 5 * 60) = -7500 seconds.
@@ -675,7 +674,6 @@ Public Class frmMain
 
 #Region "Init EULA"
         Dim objInfo As AssemblyInfo
-        Dim sPath As String
 
         ' A missing settings folder is treated as the first run: defaults are written and the EULA
         ' is shown before any settings file is read.
@@ -857,19 +855,16 @@ Public Class frmMain
             sResult = "Canceled 01!"
             GoTo EndRoutine
         End If
-        Dim Str2 As String
+        Dim sTrace As String
         Dim iResult As Integer = 0
         Dim iIncrement As Integer = 0
-        Dim My_Comp As New Microsoft.VisualBasic.Devices.Computer
         dsSync = New DataSet()
         dsSync.ReadXml(sPathUserSetting & "temp\SyncWrk.xml")
 
-        Dim str_Delete As String = "=>"
         Dim i As Integer
         Dim blnOverwrite As Boolean = bln_Overwrite
         Dim blnCopy As Boolean
         Dim j As Integer = 0
-        Dim y As Integer = 0
         Dim f As System.IO.FileInfo
 
         ' Switches the progress label to the deletion wording for the first pass.
@@ -900,7 +895,7 @@ Public Class frmMain
         End Try
         Dim sOperation As String
         Dim sFilename As String
-        Dim Str As Integer
+        Dim iPercent As Integer
         If SortedView.Count = 0 Then
             sResult = sResult & getErrorString("042")
         Else
@@ -917,13 +912,13 @@ Public Class frmMain
                 sOperation = SortedView(intI).Item("status")
                 sFilename = SortedView(intI).Item("filename_org")
 
-                Str2 = ";;;" & sFilename & " ;" & sOperation & ";" & getString("sDelete")
+                sTrace = ";;;" & sFilename & " ;" & sOperation & ";" & getString("sDelete")
 
                 Try
                     ' sTo must end in a backslash and filename_org is relative; the two are joined
                     ' by plain concatenation.
                     f = New System.IO.FileInfo(sTo & sFilename)
-                    myTraceb.Write(Str2)
+                    myTraceb.Write(sTrace)
                     ' With deletion off, the row is still counted and marked deleted, but no file
                     ' is touched.
                     If bln_Delete = True Then
@@ -961,10 +956,10 @@ Public Class frmMain
                 ' The percentage uses the 1-based position. Row 3 of 8 gives 3 / 8 * 100 = 37.5,
                 ' which CType rounds to 38 (ties go to the even integer). ReportProgress is called
                 ' only when the value rises, so at most about 100 times per pass.
-                Str = CType(CSng(intI + 1) / SortedView.Count * 100, Integer)
-                If Str > j Then
-                    j = Str
-                    worker.ReportProgress(Str)
+                iPercent = CType(CSng(intI + 1) / SortedView.Count * 100, Integer)
+                If iPercent > j Then
+                    j = iPercent
+                    worker.ReportProgress(iPercent)
                 End If
             Next
 
@@ -1012,12 +1007,12 @@ Public Class frmMain
                 sOperation = SortedView(intI).Item("status")
                 sFilename = SortedView(intI).Item("filename_org")
 
-                Str2 = ";" & sFilename & ";" & sFilename & ";" & sOperation
+                sTrace = ";" & sFilename & ";" & sFilename & ";" & sOperation
 
                 Try
                     CheckFolder(sTo, sFilename)
                     f = New System.IO.FileInfo(sFrom & sFilename)
-                    myTraceb.Write(";" & Str2 & ";" & getString("Button_Copy"))
+                    myTraceb.Write(";" & sTrace & ";" & getString("Button_Copy"))
 
                     If blnOverwrite = True Then
                         f.CopyTo(sTo & sFilename, True)
@@ -1047,7 +1042,6 @@ Public Class frmMain
                 Catch ex As IO.IOException
                     myTraceb.WriteLine(";" & getString("sFailure"))
                     myTraceb.WriteException(ex, bln_debug)
-                    Dim sError As String = ex.Message & ControlChars.NewLine & ex.GetType.ToString
                     ' With overwrite already on, an IOException is treated as fatal: the message
                     ' is shown and the whole routine stops.
                     If blnOverwrite = False Then
@@ -1111,10 +1105,10 @@ Public Class frmMain
                 Finally
                 End Try
                 If blnCopy Then
-                    Str = CType(CSng(intI + 1) / SortedView.Count * 100, Integer)
-                    If Str > j Then
-                        j = Str
-                        worker.ReportProgress(Str)
+                    iPercent = CType(CSng(intI + 1) / SortedView.Count * 100, Integer)
+                    If iPercent > j Then
+                        j = iPercent
+                        worker.ReportProgress(iPercent)
                     End If
                 End If
             Next
@@ -1240,7 +1234,6 @@ EndRoutine:
     ''' </summary>
     Public Sub ReadIniFile()
         Dim tbl As DataTable, i As Integer
-        Dim rw As DataRow
         Dim dsIni As DataSet
         Dim rws As DataRowCollection
 
@@ -1337,7 +1330,6 @@ EndRoutine:
     ''' </summary>
     Public Sub UpdateIniFile()
         Dim tbl As DataTable, i As Integer
-        Dim rw As DataRow
         Dim dsIni As DataSet
         Dim rws As DataRowCollection
 
@@ -1439,8 +1431,7 @@ EndRoutine:
     Public Sub Populate_List()
         If bln_cancel = True Then Return
         Dim CurrencyMgr As CurrencyManager
-        Dim sResult As String
-        Dim i As Integer, intCount As Integer
+        Dim i As Integer
         Dim dvDs As DataView
         Dim dtSync As DataTable, dtCombo As DataTable, dvCombo As DataView, drX As DataRowView, dtrX As DataRow
         SyncLock DataGrid1
@@ -1458,9 +1449,9 @@ EndRoutine:
                 dvDs.AllowEdit = True
                 For i = 0 To dvDs.Count - 1
                     If bln_cancel = True Then Return
-                    ' The "#quot#" placeholder becomes an apostrophe again in dsSync. The edited
+                    ' The sQuote placeholder becomes an apostrophe again in dsSync. The edited
                     ' names reach the file when Button_Copy_Click writes it.
-                    dvDs.Item(i).Row("filename_org") = Replace(dvDs.Item(i).Row("filename_org"), "#quot#", "'")
+                    dvDs.Item(i).Row("filename_org") = Replace(dvDs.Item(i).Row("filename_org"), sQuote, "'")
                 Next
             End If
 
@@ -1628,8 +1619,6 @@ EndRoutine:
     Private Sub cbo_from_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo_from.Validated
         If blnCancel = True Then Exit Sub
         Dim sTmp As String = CType(sender, ComboBox).Text
-        Dim hs1 As ArrayList = New ArrayList
-        Dim htFROM As Hashtable = New Hashtable
         If sTmp.Length = 0 Then Exit Sub
         ' The trailing backslash is required because file paths are built as folder & relative
         ' name.
@@ -1763,9 +1752,9 @@ EndRoutine:
 
     Private Sub MenuItem_History_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Dim frmSearch As New frmHistory
-        frmSearch.ShowDialog(Me)
-        frmSearch.Dispose()
+        Dim f As New frmHistory
+        f.ShowDialog(Me)
+        f.Dispose()
         sResource = "frmMain"
         sResource_Error = "error"
     End Sub
@@ -1802,17 +1791,14 @@ EndRoutine:
         Dim ht As Hashtable = New Hashtable
         If FromTo = e_FromTo.e_from Then Combo2 = cbo_from
         If FromTo = e_FromTo.e_to Then Combo2 = cbo_to
-        Dim dicEntryNext As DictionaryEntry
         Dim dicEntry As DictionaryEntry
-        Dim iLoop As Integer = 0
 
         Dim ic As ComboBox.ObjectCollection = Combo2.Items
         Dim ie As IEnumerator = ic.GetEnumerator
         Dim i As Integer = 0
         ie.Reset()
         While ie.MoveNext
-            dicEntryNext = ie.Current
-            dicEntry = dicEntryNext
+            dicEntry = ie.Current
             ' Exact, case-sensitive comparison.
             If sText <> dicEntry.Value Then
                 ht.Add(i, dicEntry.Value)
@@ -2007,9 +1993,9 @@ EndRoutine:
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub mnuDisplay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAdvanced.Click
-        Dim frmSearch As New frmDisplay
-        frmSearch.ShowDialog(Me)
-        frmSearch.Dispose()
+        Dim f As New frmDisplay
+        f.ShowDialog(Me)
+        f.Dispose()
         sResource = "frmMain"
         sResource_Error = "Error"
         UpdateIniFile()
@@ -2061,9 +2047,9 @@ EndRoutine:
     <System.Diagnostics.CodeAnalysis.SuppressMessage("Microsoft.Performance", "CA1811:AvoidUncalledPrivateCode")> _
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub mnuMaintenance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpdesk.Click
-        Dim frmSearch As New frmHelpdesk
-        frmSearch.ShowDialog(Me)
-        frmSearch.Dispose()
+        Dim f As New frmHelpdesk
+        f.ShowDialog(Me)
+        f.Dispose()
         sResource = "frmMain"
         sResource_Error = "error"
     End Sub
@@ -2079,13 +2065,10 @@ EndRoutine:
     ''' </summary>
     Private Sub DeleteRef()
         Dim i As Integer = 0
-        Dim dtrX As DataRowView
         Dim ds As DataSet
         Dim sTmp As String
         Dim al As New ArrayList
 
-        Dim dicEntryNext As DictionaryEntry
-        Dim dicEntry As DictionaryEntry
         resultLabel.Text = ""
         Try
             With DataGrid1
@@ -2156,9 +2139,9 @@ EndRoutine:
 #Region "History"
 
     Private Sub mnuRecentFoldersS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRecentFolders.Click
-        Dim frmSearch As New frmHistory
-        frmSearch.ShowDialog(Me)
-        frmSearch.Dispose()
+        Dim f As New frmHistory
+        f.ShowDialog(Me)
+        f.Dispose()
         sResource = "frmMain"
         sResource_Error = "error"
     End Sub
@@ -2167,9 +2150,9 @@ EndRoutine:
 
 #Region "Menu About"
     Private Sub mnuAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
-        Dim frmSearch As New frmAbout
-        frmSearch.ShowDialog(Me)
-        frmSearch.Dispose()
+        Dim f As New frmAbout
+        f.ShowDialog(Me)
+        f.Dispose()
         sResource = "frmMain"
         sResource_Error = "error"
     End Sub
@@ -2184,10 +2167,9 @@ EndRoutine:
     Private Sub OpenFileOrgToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenFileOrgToolStripMenuItem.Click
         Dim sTmp As String = String.Empty
         Dim i As Integer = 0
-        Dim j As Integer = 0
         Dim sPath As String = String.Empty
         Dim sFilename As String = String.Empty
-        Dim struct As String = String.Empty
+        Dim sRel As String = String.Empty
         Dim sDateOrg As String
         Dim sDateDest As String
         Dim als As New ArrayList
@@ -2207,8 +2189,8 @@ EndRoutine:
         Catch ex As Exception
         End Try
         If als.Count <> 1 Then MsgBox(getString("sSelectRow"), MsgBoxStyle.Information) : Return
-        For Each struct In als
-            sTmp = cbo_from.Text & struct
+        For Each sRel In als
+            sTmp = cbo_from.Text & sRel
             sFilename = ExtractDir(sTmp)
             sPath = sTmp.Substring(0, sTmp.Length - sFilename.Length)
             If sDateOrg.Length = 0 Then
@@ -2226,12 +2208,11 @@ EndRoutine:
     Private Sub GoToFolderDestToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GoToFolderDestToolStripMenuItem.Click
         Dim sTmp As String = String.Empty
         Dim i As Integer = 0
-        Dim j As Integer = 0
-        Dim sFilename As String = String.Empty
+        Dim sPath As String = String.Empty
         Dim sDateOrg As String
         Dim sDateDest As String
-        Dim struct2 As String = String.Empty
-        Dim struct3 As String = String.Empty
+        Dim sRel As String = String.Empty
+        Dim sFilename As String = String.Empty
         Dim als As New ArrayList
         Try
             With DataGrid1
@@ -2248,12 +2229,12 @@ EndRoutine:
         Catch ex As Exception
         End Try
         If als.Count <> 1 Then MsgBox(getString("sSelectRow"), MsgBoxStyle.Information) : Return
-        For Each struct2 In als
-            sTmp = cbo_to.Text & struct2
-            struct3 = ExtractDir(sTmp)
-            sFilename = sTmp.Substring(0, sTmp.Length - struct3.Length)
+        For Each sRel In als
+            sTmp = cbo_to.Text & sRel
+            sFilename = ExtractDir(sTmp)
+            sPath = sTmp.Substring(0, sTmp.Length - sFilename.Length)
             ' An empty target date (column 3) means the file is not in the target.
-            If sDateDest.Length = 0 Then MsgBox("Folder does not exist") Else GoToLink(sFilename)
+            If sDateDest.Length = 0 Then MsgBox("Folder does not exist") Else GoToLink(sPath)
         Next
     End Sub
 #End Region
@@ -2262,11 +2243,10 @@ EndRoutine:
     Private Sub OpenFileDestToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenFileDestToolStripMenuItem.Click
         Dim sTmp As String = String.Empty
         Dim i As Integer = 0
-        Dim j As Integer = 0
         Dim sPath As String = String.Empty
         Dim sFilename As String = String.Empty
 
-        Dim struct As String = String.Empty
+        Dim sDateDest As String = String.Empty
         Dim als As New ArrayList
         Dim sError As String = getErrorString("sFileNotFound")
         Try
@@ -2275,8 +2255,7 @@ EndRoutine:
                     sTmp = .Item(i, 0).ToString
                     If .IsSelected(i) Then
                         als.Add(sTmp)
-                        struct = .Item(i, 1).ToString
-                        struct = .Item(i, 3).ToString
+                        sDateDest = .Item(i, 3).ToString
                     End If
                     i = i + 1
                 Loop
@@ -2284,12 +2263,12 @@ EndRoutine:
         Catch ex As Exception
         End Try
         If als.Count <> 1 Then MsgBox(getString("sSelectRow"), MsgBoxStyle.Information) : Return
-        For Each struct2 As String In als
-            sTmp = cbo_to.Text & struct2
+        For Each sRel As String In als
+            sTmp = cbo_to.Text & sRel
 
             sFilename = ExtractDir(sTmp)
             sPath = sTmp.Substring(0, sTmp.Length - sFilename.Length)
-            If struct.Length = 0 Then
+            If sDateDest.Length = 0 Then
                 Dim strmsg As String = Replace(sError, "%1", sFilename)
                 strmsg = Replace(strmsg, "%2", sPath)
                 MsgBox(strmsg, MsgBoxStyle.Information)
@@ -2308,13 +2287,9 @@ EndRoutine:
     Private Sub CompareFilesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CompareFilesToolStripMenuItem.Click
         Dim sTmp As String = String.Empty
         Dim i As Integer = 0
-        Dim j As Integer = 0
-        Dim sPath As String = String.Empty
-        Dim sFilename As String = String.Empty
         Dim sDateOrg As String
         Dim sDateDest As String
         Dim als As New ArrayList
-        Dim sError As String = getErrorString("sFileNotFound")
         Try
             With DataGrid1
                 Do While True
@@ -2332,7 +2307,6 @@ EndRoutine:
         If als.Count <> 1 Then MsgBox(getString("sSelectRow"), MsgBoxStyle.Information) : Return
         ' Nothing is compared when either date is empty, meaning the file is missing on that side.
         If sDateOrg.Length = 0 Or sDateDest.Length = 0 Then Return
-        Dim sA, sB As String
         Dim sRel As String = String.Empty
         Dim sFrom As String
         Dim sTo As String
@@ -2388,11 +2362,10 @@ EndRoutine:
     Private Sub GotoFolderOrgToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GotoFolderOrgToolStripMenuItem.Click
         Dim sTmp As String = String.Empty
         Dim i As Integer = 0
-        Dim j As Integer = 0
+        Dim sPath As String = String.Empty
+        Dim sDateOrg As String = String.Empty
+        Dim sDateDest As String = String.Empty
         Dim sFilename As String = String.Empty
-        Dim struct As String = String.Empty
-        Dim struct2 As String = String.Empty
-        Dim struct3 As String = String.Empty
         Dim als As New ArrayList
         Try
             With DataGrid1
@@ -2400,8 +2373,8 @@ EndRoutine:
                     sTmp = .Item(i, 0).ToString
                     If .IsSelected(i) Then
                         als.Add(sTmp)
-                        struct = .Item(i, 1).ToString
-                        struct2 = .Item(i, 3).ToString
+                        sDateOrg = .Item(i, 1).ToString
+                        sDateDest = .Item(i, 3).ToString
                     End If
                     i = i + 1
                 Loop
@@ -2409,11 +2382,11 @@ EndRoutine:
         Catch ex As Exception
         End Try
         If als.Count <> 1 Then MsgBox(getString("sSelectRow"), MsgBoxStyle.Information) : Return
-        For Each struct2 In als
-            sTmp = cbo_from.Text & struct2
-            struct3 = ExtractDir(sTmp)
-            sFilename = sTmp.Substring(0, sTmp.Length - struct3.Length)
-            If struct.Length = 0 Then MsgBox("Folder does not exist") Else GoToLink(sFilename)
+        For Each sRel As String In als
+            sTmp = cbo_from.Text & sRel
+            sFilename = ExtractDir(sTmp)
+            sPath = sTmp.Substring(0, sTmp.Length - sFilename.Length)
+            If sDateOrg.Length = 0 Then MsgBox("Folder does not exist") Else GoToLink(sPath)
         Next
     End Sub
 #End Region
@@ -2427,21 +2400,19 @@ EndRoutine:
 
         Dim sTmp As String = String.Empty
         Dim i As Integer = 0
-        Dim j As Integer = 0
         Dim sPath As String = String.Empty
         Dim sFilename As String = String.Empty
-        Dim struct As String = String.Empty
-        Dim also As String = String.Empty
+        Dim sDateOrg As String = String.Empty
+        Dim sDateDest As String = String.Empty
         Dim als As New ArrayList
-        Dim sError As String = getErrorString("sFileNotFound")
         Try
             With DataGrid1
                 Do While True
                     sTmp = .Item(i, 0).ToString
                     If .IsSelected(i) Then
                         als.Add(sTmp)
-                        struct = .Item(i, 1).ToString
-                        also = .Item(i, 3).ToString
+                        sDateOrg = .Item(i, 1).ToString
+                        sDateDest = .Item(i, 3).ToString
                     End If
                     i = i + 1
                 Loop
@@ -2455,8 +2426,8 @@ EndRoutine:
             sPath = sTmp.Substring(0, sTmp.Length - sFilename.Length)
 
             ' An empty path tells FileExplorer that the file is absent on that side.
-            If struct.Length > 0 Then file_exp.FileExplorer.sFilenameS = sPath & sFilename Else file_exp.FileExplorer.sFilenameS = ""
-            If also.Length > 0 Then file_exp.FileExplorer.sFilenameT = cbo_to.Text & sTmp.Substring(cbo_from.Text.Length) Else file_exp.FileExplorer.sFilenameT = ""
+            If sDateOrg.Length > 0 Then file_exp.FileExplorer.sFilenameS = sPath & sFilename Else file_exp.FileExplorer.sFilenameS = ""
+            If sDateDest.Length > 0 Then file_exp.FileExplorer.sFilenameT = cbo_to.Text & sTmp.Substring(cbo_from.Text.Length) Else file_exp.FileExplorer.sFilenameT = ""
             file_exp.FileExplorer.bHidden = bln_Hidden
             file_exp.FileExplorer.bSystem = bln_System
             file_exp.FileExplorer.sLang = sLang
