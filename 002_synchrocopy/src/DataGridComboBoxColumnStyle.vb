@@ -1,5 +1,4 @@
 Imports System.Data.OleDb
-Imports coyotito.ini
 
 ''' <summary>
 ''' Grid column that edits its cell through a DataGridComboBox bound to a lookup table. The cell

@@ -112,7 +112,6 @@ Public Class frmDisplay
 
                 ' flags are updated based on check buttons
                 frmOwner.bln_Upd = chkUpd.Checked
-                frmOwner.bln_Upd = chkUpd.Checked
                 frmOwner.bln_del_to_bin = chkDelToBIN.Checked
                 frmOwner.bln_UpdContent = chkUpdContent.Checked
                 frmOwner.bln_New = chkNew.Checked

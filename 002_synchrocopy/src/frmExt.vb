@@ -49,7 +49,7 @@ Public Class frmExt
         Me.DataGrid1.CaptionText = ""
         Me.DataGrid1.DataSource = mySortedView
 
-        Dim boxstylemain As New DataGridTableStyle
+        Dim boxstylemain As DataGridTableStyle
         Dim cmstyleItemName As DataGridColumnStyle
         Dim cmstyleItemType As DataGridColumnStyle
         Dim h As Integer
